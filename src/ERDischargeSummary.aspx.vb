@@ -633,12 +633,12 @@ Public Class EMR_ERDischargeSummary
             er.Docode = Request("DoCode")
             er.Vistno = Request("VisitNo")
 
-            er.ReasonOfAdmission = txtreason.InnerText.Replace("'", "''")
-            er.CoMorbid = txtCoMorbid.InnerText.Replace("'", "''")
-            er.SignificantFindings = txtSignificantFindings.InnerText.Replace("'", "''")
-            er.ConditionOndischarge = txtConditionOnDischarge.InnerText.Replace("'", "''")
-            er.OtherInstructions = txtotherinst.InnerText.Replace("'", "''")
-            er.ModeOfTransreason = txtModeOfTrans.Value.Replace("'", "''")
+            er.ReasonOfAdmission = txtreason.InnerText
+            er.CoMorbid = txtCoMorbid.InnerText
+            er.SignificantFindings = txtSignificantFindings.InnerText
+            er.ConditionOndischarge = txtConditionOnDischarge.InnerText
+            er.OtherInstructions = txtotherinst.InnerText
+            er.ModeOfTransreason = txtModeOfTrans.Value
             If RadFollowUp.SelectedValue() <> "NA" Then
                 er.FollowUp = RadFollowUp.SelectedValue
             End If

@@ -876,7 +876,6 @@ Public Class emr_erdischargesummary_aspx
         UpdatePanel2 = __ctrl
         __ctrl.ContentTemplate = New System.Web.UI.CompiledTemplateBuilder(New System.Web.UI.BuildTemplateMethod(AddressOf __BuildControlUpdatePanel2Content))
         __ctrl.ID = "UpdatePanel2"
-        CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "height: 95%;")
         Return __ctrl
     End Function
 
