@@ -2,7 +2,7 @@
 # bash run.sh install | build | start | test
 #   install  installs what is missing: Debian's packages, then the NuGet and npm packages
 #   build    builds src/App.vbproj into src/bin
-#   start    starts PostgreSQL (creating the database and its schema when missing) and serves the site
+#   start    builds, starts PostgreSQL (creating the database and its schema when missing) and serves the site
 #            on http://127.0.0.1:$PORT (default 8080) with fastcgi-mono-server4 behind nginx, in the foreground
 #   test     install, build, start the site in the background, run the tests against it, stop it
 set -euo pipefail
@@ -33,6 +33,7 @@ database() {
 }
 
 start() {
+    build
     database
     local dir
     dir=$(mktemp -d)
@@ -55,26 +56,33 @@ http {
     }
 }
 CONF
-    nginx -c "$dir/nginx.conf"
-    trap 'kill $(cat "$dir/nginx.pid") 2>/dev/null; kill $fastcgi 2>/dev/null' EXIT
-    echo "Serving http://127.0.0.1:$PORT/EMR/ERDischargeSummary.aspx"
+    nginx -c "$dir/nginx.conf" -g 'daemon off;' &
+    local nginx=$!
     fastcgi-mono-server4 /applications=/:"$PWD/src" /socket=tcp:127.0.0.1:$FASTCGI_PORT &
-    fastcgi=$!
+    local fastcgi=$!
+    trap "kill $nginx $fastcgi 2>/dev/null" EXIT
+    trap 'exit 143' TERM INT
+    echo "Serving http://127.0.0.1:$PORT/EMR/ERDischargeSummary.aspx"
     wait $fastcgi
 }
 
-test() {
+run_tests() {
     install
     build
     dotnet build tests/App.Tests.vbproj -nologo -v q
     start > /tmp/erdischarge-site.log 2>&1 &
-    local site=$!
-    trap 'kill $site 2>/dev/null; wait $site 2>/dev/null' EXIT
+    site=$!
+    trap 'kill $site; wait $site || true' EXIT
     for _ in $(seq 1 60); do
-        curl -s -o /dev/null "http://127.0.0.1:$PORT/Login.aspx" && break
+        curl -sf -o /dev/null "http://127.0.0.1:$PORT/Login.aspx" && break
         sleep 1
     done
-    dotnet test tests/App.Tests.vbproj --no-build -nologo
+    dotnet test tests/App.Tests.vbproj --no-build -nologo | tee /tmp/erdischarge-tests.log
+    sed -nE 's/.*Failed: +([0-9]+), Passed: +([0-9]+).*/\2 passed, \1 failed/p' /tmp/erdischarge-tests.log
 }
 
-"${1:-start}"
+case "${1:-start}" in
+    install | build | start) "$1" ;;
+    test) run_tests ;;
+    *) echo "usage: bash run.sh install|build|start|test" >&2; exit 2 ;;
+esac
