@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # bash run.sh install | build | start | test
-#   install  installs what is missing: Debian's packages, then the NuGet and npm packages
+#   install  installs what is missing: Debian's packages, then the npm and NuGet packages
 #   build    builds src/App.vbproj into src/bin
 #   start    builds, starts PostgreSQL (creating the database and its schema when missing) and serves the site
 #            on http://127.0.0.1:$PORT (default 8080) with fastcgi-mono-server4 behind nginx, in the foreground
@@ -16,6 +16,7 @@ install() {
         apt-get update -q
         DEBIAN_FRONTEND=noninteractive apt-get install -y -q mono-complete mono-fastcgi-server4 nginx-light postgresql
     fi
+    npm ci --no-audit --no-fund
     dotnet restore src/App.vbproj
 }
 
