@@ -1,8 +1,5 @@
 ' Stand-in for the hospital's sign-in service, which this program leaves to another part (see README).
 ' It checks no password: it puts the UserCode and HoCode it is given into the session and sends the user back to ReturnUrl.
-Imports System.Web
-Imports System.Web.SessionState
-
 Public Class SignInStub
     Implements IHttpHandler, IRequiresSessionState
 

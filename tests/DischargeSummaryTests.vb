@@ -1,8 +1,4 @@
-Imports System.Globalization
-Imports System.Net.Http
-Imports System.Text
-
-' Each job of the ER discharge summary page, driven through the running browser.
+' Each job of the ER discharge summary page, driven through the running site.
 Public Class DischargeSummaryTests
     Private ReadOnly browser As New Site()
 

@@ -1,7 +1,3 @@
-Imports System.Net
-Imports System.Net.Http
-Imports System.Text.RegularExpressions
-Imports System.Web
 Imports Npgsql
 
 ' Drives the running site as a browser does (cookies, form postbacks) and seeds its database.

@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 ' A patient's ER visit two days ago with one doctor at hospital H1, and what was recorded in it.
 Public Class Visit
     Public Const SignDoctor As String = "TDSIGN", Password As String = "pass'word", PlainDoctor As String = "TDPLAIN"

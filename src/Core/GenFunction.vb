@@ -1,8 +1,3 @@
-Imports System.Globalization
-Imports System.IO
-Imports System.Web
-Imports System.Web.UI
-
 Namespace Cylaza.Sysatro.CAS.Core
     Public Class GenFunction
         Public Const SignInPage As String = "~/Login.aspx"
