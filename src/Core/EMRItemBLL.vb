@@ -5,7 +5,7 @@ Namespace Cylaza.Sysatro.CAS.Core
         Public Function LoadCompExam(ByVal opnKey As Integer, ByVal group As Integer, ByVal ptNo As String, ByVal doCode As String, ByVal previousDate As String, ByVal repKey As String, ByVal slNo As Integer) As DataTable
             Dim after As Object = Nothing
             Dim parsed As Date
-            If previousDate <> "" AndAlso New GenFunction().ConvertToDate(previousDate, parsed, "dd/MM/yyyy HH:mm:ss") Then
+            If New GenFunction().ConvertToDate(previousDate, parsed, "dd/MM/yyyy HH:mm:ss") Then
                 after = parsed
             End If
             Return DBHelper.GetDataTable("SELECT EDC_SLNO, EDC_REPKEY, REMARKS FROM EMR_COMPEXAM WHERE OPN_KEY = @opn AND EDC_GROUP = @grp AND PT_NO = @pt AND DO_CODE = @do" &
