@@ -439,6 +439,7 @@ Public Class EMR_ERDischargeSummary
 
             sb.AppendLine(html)
             DivInfusion.InnerHtml = sb.ToString
+            html = ""
 
             If opnKey > 0 Then
                 sb.Clear()

@@ -79,6 +79,15 @@ Public Class DischargeSummaryTests
     End Sub
 
     <Fact>
+    Public Sub InfusionsWithoutMedicationsShowOnlyTheInfusionTable()
+        Dim erVisit As New Visit()
+        Site.Sql("INSERT INTO ER_INFUSION (OPN_KEY, FLUIDNAME) VALUES (@opn, 'Ringer lactate')", "opn", erVisit.OpnKey)
+        browser.OpenSignedIn(erVisit.Page)
+        Assert.Single(Regex.Matches(browser.Html, "Ringer lactate"))
+        Assert.Matches("id=""DivMedication""[^>]*>\s*</div>", browser.Html)
+    End Sub
+
+    <Fact>
     Public Sub SignatureBoxOnlyForADoctorWhoseSettingAsksForIt()
         browser.OpenSignedIn(New Visit(Visit.PlainDoctor).Page)
         Assert.Null(browser.Element("chksignAuth"))
