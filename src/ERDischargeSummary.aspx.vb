@@ -654,6 +654,7 @@ Public Class EMR_ERDischargeSummary
             End If
             er.ModeOfTrans = RadModeOfTrans.SelectedValue
             er.SignAuth = hidValidateStatus.Value
+            If er.SignAuth = "Y" AndAlso Session("SignAuthDoCode") <> Request("DoCode") Then er.SignAuth = "N"
             opd = opdbll.GetOpConsultation(Request("VisitNo"), Request("pt_no"), Request("DoCode"), "N")
             opd.DoctorCode = Request("DoCode")
             opd.VisitSlNo = Request("VisitNo")
@@ -662,6 +663,7 @@ Public Class EMR_ERDischargeSummary
             opd.UserCode = Session("UserCode")
             If (cDesk.SaveERDischargeSummary(er, opd)) Then
                 RunScript("ShowError('Info','Data Saved Successfully');")
+                Session.Remove("SignAuthDoCode")
                 LoadSavedData()
 
                 btCancel.Enabled = True
@@ -676,11 +678,12 @@ Public Class EMR_ERDischargeSummary
                 RunScript("$('#btCancel').attr('disabled','disabled');", True)
             End If
         Catch ex As Exception
+            RunScript("ShowError('Error','Failed to save!.');")
             gLbl.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
 
         End Try
     End Sub
-    <WebMethod()> _
+    <WebMethod(EnableSession:=True)> _
     Public Shared Function ValidateUpdateDocSign(paramData As Dictionary(Of String, String)) As String
 
         Dim deskBll As New CareDeskBLL()
@@ -690,8 +693,10 @@ Public Class EMR_ERDischargeSummary
         Dim retStr As String
         If deskBll.ValidateUpdateDocPassword(docode, dopassword) Then
             retStr = True
+            HttpContext.Current.Session("SignAuthDoCode") = docode
         Else
             retStr = False
+            HttpContext.Current.Session.Remove("SignAuthDoCode")
         End If
 
 

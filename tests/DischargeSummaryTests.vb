@@ -159,18 +159,23 @@ Public Class DischargeSummaryTests
         Assert.Equal("{""d"":""False""}", ValidateDocSign(Visit.SignDoctor, "wrong"))
         Assert.Equal("{""d"":""False""}", ValidateDocSign(Visit.PlainDoctor, Visit.Password))
 
+        ' The last check failed, so a ticked box is saved unsigned.
+        Dim unchecked As New Visit()
+        browser.OpenSignedIn(unchecked.Page)
+        browser.PostBack("__EVENTTARGET=btSave", "txtAdmissDischargeTime=" & DischargeText(unchecked.At(20)), "chksignAuth=on", "hidValidateStatus=Y")
+        Assert.Equal("N", unchecked.Saved("ODC_SIGNAUTH"))
+
         Dim erVisit As New Visit()
-        browser.OpenSignedIn(erVisit.Page)
+        browser.Open(erVisit.Page)
+        ValidateDocSign(Visit.SignDoctor, Visit.Password)
         browser.PostBack("__EVENTTARGET=btSave", "txtAdmissDischargeTime=" & DischargeText(erVisit.At(20)), "chksignAuth=on", "hidValidateStatus=Y")
         Assert.Equal("Y", erVisit.Saved("ODC_SIGNAUTH"))
         browser.Open(erVisit.Page)
         Assert.True(browser.Element("chksignAuth").ContainsKey("checked"))
     End Sub
 
-    Private Shared Function ValidateDocSign(ByVal doCode As String, ByVal password As String) As String
+    Private Function ValidateDocSign(ByVal doCode As String, ByVal password As String) As String
         Dim body As String = "{""paramData"":{""docode"":""" & doCode & """,""password"":""" & password.Replace("""", "\""") & """}}"
-        Using client As New HttpClient()
-            Return client.PostAsync(Site.BaseUrl & "/EMR/ERDischargeSummary.aspx/ValidateUpdateDocSign", New StringContent(body, Encoding.UTF8, "application/json")).Result.Content.ReadAsStringAsync().Result
-        End Using
+        Return browser.CallPageMethod("/EMR/ERDischargeSummary.aspx/ValidateUpdateDocSign", body)
     End Function
 End Class

@@ -17,6 +17,11 @@ Public Class Site
         Return Receive(client.PostAsync(BaseUrl & pathAndQuery, New FormUrlEncodedContent(fields)).Result)
     End Function
 
+    ' Calls a page method as the page's script does, in the visitor's session.
+    Public Function CallPageMethod(ByVal pathAndQuery As String, ByVal json As String) As String
+        Return client.PostAsync(BaseUrl & pathAndQuery, New StringContent(json, Encoding.UTF8, "application/json")).Result.Content.ReadAsStringAsync().Result
+    End Function
+
     Private Function Receive(ByVal response As HttpResponseMessage) As String
         Path = response.RequestMessage.RequestUri.PathAndQuery
         Html = response.Content.ReadAsStringAsync().Result
