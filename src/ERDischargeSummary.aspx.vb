@@ -76,7 +76,7 @@ Public Class EMR_ERDischargeSummary
         Dim dtTemp As New DataTable
         Dim dtopnKey As New DataTable
         Dim naslno As Integer = 0
-        Dim enentDate As Date = DateTime.Now
+        Dim eventDate As Date = DateTime.Now
         Dim strStartDate As String
         Try
 
@@ -88,12 +88,12 @@ Public Class EMR_ERDischargeSummary
 
                 If Not IsDBNull(dtTemp.Rows(0)("ENT_DATE")) Then
                     strStartDate = GenFun.GetDateString(dtTemp.Rows(0)("ENT_DATE"), "dd/MM/yyyy HH:mm:ss")
-                    GenFun.ConvertToDate(strStartDate, enentDate, "dd/MM/yyyy HH:mm:ss")
+                    GenFun.ConvertToDate(strStartDate, eventDate, "dd/MM/yyyy HH:mm:ss")
                 End If
             End If
             Dim PreviousDate As String = ""
             Dim dtAssessment As DataTable
-            dtAssessment = oDuserTrackingBll.LoadPrevNextAsssessments(enentDate, naslno, PreviousDate, Request("pt_no"), Request("DoCode"), "ERASSESSMENT")
+            dtAssessment = oDuserTrackingBll.LoadPrevNextAssessments(eventDate, naslno, PreviousDate, Request("pt_no"), Request("DoCode"), "ERASSESSMENT")
 
             If (dtAssessment IsNot Nothing) Then
                 If dtAssessment.Rows.Count > 0 Then
@@ -137,11 +137,11 @@ Public Class EMR_ERDischargeSummary
                     opnKey = dtopnKey.Rows(0)("OPN_KEY")
                 End If
             End If
-            Dim emrEditemBll As New EMRItemBLL()
+            Dim emrItemBll As New EMRItemBLL()
             Dim dtCompExam As New DataTable()
 
             If (opnKey > 0) Then
-                dtCompExam = emrEditemBll.LoadCompExam(opnKey, Val(10), Request("pt_no"), Request("DoCode"), PreviousDate, "", 0)
+                dtCompExam = emrItemBll.LoadCompExam(opnKey, Val(10), Request("pt_no"), Request("DoCode"), PreviousDate, "", 0)
                 If dtCompExam.Rows.Count > 0 Then
                     If (dtCompExam.Select("EDC_REPKEY='CHIEFCOMPLAINTS'").Count > 0) Then
                         Dim dtChiefComplaints As DataTable = dtCompExam.Select("EDC_REPKEY='CHIEFCOMPLAINTS'").CopyToDataTable()
@@ -323,15 +323,15 @@ Public Class EMR_ERDischargeSummary
             Dim prescBll As New PrescriptionBLL()
             Dim html As String = ""
             If opnKey > 0 Then
-                Dim dtInfusuin As New DataTable()
-                dtInfusuin = prescBll.LoadERInfusions(opnKey)
-                If (dtInfusuin.Rows.Count > 0) Then
+                Dim dtInfusion As New DataTable()
+                dtInfusion = prescBll.LoadERInfusions(opnKey)
+                If (dtInfusion.Rows.Count > 0) Then
                     sb.AppendLine("<div class='TSDashBoard ThirtyPerW LGBorder LGShadow ' style='width:99%;'>")
                     sb.AppendLine("<h4>Infusion Details</h4>")
                     sb.AppendLine("<div class='DashContent' style='margin-bottom: 0px;'>")
 
                 End If
-                If (dtInfusuin.Rows.Count > 0) Then
+                If (dtInfusion.Rows.Count > 0) Then
                     TrSummaryOfProcedures.Visible = True
                     html = "<table width='100%' class='TableData FS11 TableDataHover' align='center' cellpadding='0' cellspacing='1'>"
 
@@ -349,7 +349,7 @@ Public Class EMR_ERDischargeSummary
                     html = html & "</tr>"
 
 
-                    For Each row As DataRow In dtInfusuin.Rows
+                    For Each row As DataRow In dtInfusion.Rows
 
 
                         html = html & "<tr>"

@@ -9,7 +9,7 @@ Namespace Cylaza.Sysatro.CAS.Core
 
         ' The patient's assessment of a type for the doctor: the one numbered naSlno, else the latest entered at or before eventDate.
         ' previousDate gets the entry time (dd/MM/yyyy HH:mm:ss) of the assessment before it, "" when there is none.
-        Public Function LoadPrevNextAsssessments(ByVal eventDate As Date, ByVal naSlno As Integer, ByRef previousDate As String, ByVal ptNo As String, ByVal doCode As String, ByVal type As String) As DataTable
+        Public Function LoadPrevNextAssessments(ByVal eventDate As Date, ByVal naSlno As Integer, ByRef previousDate As String, ByVal ptNo As String, ByVal doCode As String, ByVal type As String) As DataTable
             Dim dt As DataTable = DBHelper.GetDataTable("SELECT NA_SLNO, ENT_DATE, NAD_ARRIVALTIME, NAC_DISCHARGETO, NAD_ADMDISTIME FROM NURSE_ASSESSMENT WHERE PT_NO = @pt AND DO_CODE = @do AND NA_TYPE = @type" &
                 " AND (NA_SLNO = @sl OR ENT_DATE <= @ev) ORDER BY (NA_SLNO = @sl) DESC, ENT_DATE DESC, NA_SLNO DESC LIMIT 1", "pt", ptNo, "do", doCode, "type", type, "sl", naSlno, "ev", eventDate)
             previousDate = ""
