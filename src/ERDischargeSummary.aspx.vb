@@ -50,7 +50,6 @@ Public Class EMR_ERDischargeSummary
         Dim doctorSettingDetails As New DoctorSettingsDto()
         Dim settingBll As New SettingsBLL()
         If Not Page.IsPostBack Then
-            Dim ptBll As New PatientBLL()
             GenFunc.CheckSession()
 
             txtArrivalTime.Value = Request("VisitDate") & " " & DateTime.Now.ToString("HH:mm:ss")
@@ -141,7 +140,7 @@ Public Class EMR_ERDischargeSummary
             Dim dtCompExam As New DataTable()
 
             If (opnKey > 0) Then
-                dtCompExam = emrItemBll.LoadCompExam(opnKey, Val(10), Request("pt_no"), Request("DoCode"), PreviousDate, "", 0)
+                dtCompExam = emrItemBll.LoadCompExam(opnKey, 10, Request("pt_no"), Request("DoCode"), PreviousDate, "", 0)
                 If dtCompExam.Rows.Count > 0 Then
                     If (dtCompExam.Select("EDC_REPKEY='CHIEFCOMPLAINTS'").Count > 0) Then
                         Dim dtChiefComplaints As DataTable = dtCompExam.Select("EDC_REPKEY='CHIEFCOMPLAINTS'").CopyToDataTable()
@@ -295,7 +294,6 @@ Public Class EMR_ERDischargeSummary
             Dim isSecondaryHeaderAdded As Boolean = False
             dtDiagnosis = diagBll.LoadDiagnosis(Request("pt_no"), opnKey, "", "")
             If dtDiagnosis.Rows.Count > 0 Then
-                Dim intSerial As Integer = 1
                 For Each dr As DataRow In dtDiagnosis.Select("", "ICD_LEVEL")
                     If dr("ICD_LEVEL") = 2 And Not isSecondaryHeaderAdded Then
                         isSecondaryHeaderAdded = True
@@ -307,8 +305,7 @@ Public Class EMR_ERDischargeSummary
                     If dr("ICD_TYPE") = 1 Then
                         strDiagnosis &= "<b>? "
                     End If
-                    Dim uniqueid As String = ""
-                    strDiagnosis = strDiagnosis & HttpUtility.HtmlEncode(dr("ICD_CODE").ToString()) & "</b> - " & HttpUtility.HtmlEncode(dr("ICD_DESC").ToString()) & uniqueid & " </article>"
+                    strDiagnosis = strDiagnosis & HttpUtility.HtmlEncode(dr("ICD_CODE").ToString()) & "</b> - " & HttpUtility.HtmlEncode(dr("ICD_DESC").ToString()) & " </article>"
                 Next
                 sb.AppendLine("<tr><td>")
                 sb.AppendLine(strDiagnosis)
@@ -704,7 +701,6 @@ Public Class EMR_ERDischargeSummary
     End Function
 
     Protected Sub btCancel_Click(sender As Object, e As EventArgs) Handles btCancel.Click
-        Dim isDeleted As Boolean = False
         Dim ER As New ERDischargeSummary
         Dim deskBll As New CareDeskBLL()
         Dim dtDischargeEntry = deskBll.loadERDischargeSummary(Request("DoCode"), Request("Pt_No"), Request("VisitNo"), Session("HoCode"))
